@@ -47,11 +47,11 @@ Public Class Form1
         zeit1 = FormatDateTime(Now, DateFormat.ShortDate) & " " & FormatDateTime(hh & ":" & mm & ":00", DateFormat.LongTime)
         zeit2 = FormatDateTime(DateAdd(DateInterval.Day, 1, Now), DateFormat.ShortDate) & " " & FormatDateTime(hh & ":" & mm & ":00", DateFormat.LongTime)
 
-        ' Seconds since today's target time. If it is positive, today's time has passed, so
-        ' tomorrow's is scheduled; zero still schedules today. Example: target 03:30 at 10:00
-        ' gives a positive t, so it schedules tomorrow at 03:30.
+        ' Seconds since today's target time. If it is zero or positive, today's time has come,
+        ' so tomorrow's is scheduled. Example: target 03:30 at 10:00 gives a positive t, so it
+        ' schedules tomorrow at 03:30.
         t = DateDiff(DateInterval.Second, CDate(zeit1), Now)
-        If t > 0 Then
+        If t >= 0 Then
             Label3.Text = aktuell & zeit2
             ProgrammTimeStart(Pfad & "SoftStart.exe", DateAndTime.Day(zeit2), DateAndTime.Month(zeit2), DateAndTime.Year(zeit2), DateAndTime.Hour(zeit2), DateAndTime.Minute(zeit2), DateAndTime.Second(zeit2))
         Else
@@ -95,6 +95,8 @@ Public Class Form1
         If nn < 0 Then
             Timer2.Enabled = False
             Dim s As New Sound
+            s.Play(Pfad & "herunterfahren.wav")
+            Call SoftReset()
             Me.Close()
         End If
     End Sub

@@ -1,10 +1,11 @@
 Imports vb = Microsoft.VisualBasic
 Imports System.IO
 
-Module MainModule
+Public Module MainModule
     Public Declare Function GetUserDefaultLangID Lib "Coredll" () As Integer
     Public Declare Function GetFileAttributes Lib "Coredll" Alias "GetFileAttributesW" (ByVal lpFileName As String) As Integer 'Dateiexistenz
     Public Declare Function ProgrammTimeStart Lib "Telvotra_Net" (ByVal AppName As String, ByVal day As Integer, ByVal month As Integer, ByVal year As Integer, ByVal hours As Integer, ByVal minutes As Integer, ByVal second As Integer) As Integer 'Start
+    Public Declare Function ProgrammTimeClear Lib "Telvotra_Net" (ByVal AppName As String) As Integer 'Stop
     Public Declare Function ShellB Lib "Telvotra_Net" (ByVal AppName As String) As Integer 'Open
 
     Declare Sub keybd_event Lib "Coredll.dll" (ByVal bVk As Byte, ByVal bScan As Byte, ByVal dwFlags As Integer, ByVal dwExtraInfo As Integer)
@@ -15,6 +16,7 @@ Module MainModule
     ''' </summary>
     Public Sprache, Power, dropfile, lastdir, changeX, LI, ver
     Public Pfad
+    Public app, exe
     Public datex As DateTime 'Set <-> Get Datum von Windowslist
     Public LX As New ListView
     Public termine(1, 1)
@@ -76,7 +78,7 @@ Module MainModule
     End Sub
 
     Function apath() ' Pfad</>
-        apath = Path.GetDirectoryName([System].Reflection.Assembly.GetExecutingAssembly.GetName.CodeBase)
+        apath = Path.GetDirectoryName([System].Reflection.Assembly.GetExecutingAssembly.Location)
         If Mid(apath, Len(apath)) <> "\" Then
             apath = apath & "\"
         End If

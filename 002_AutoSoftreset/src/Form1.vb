@@ -133,7 +133,7 @@ Public Class Form1
         ' Today's date joined with the chosen hour and minute, with seconds fixed at 00. Both
         ' combo boxes must hold a valid time, because this sub has no On Error.
         t = FormatDateTime(Date.Now(), vbShortDate) & " " & FormatDateTime(CDate(ComboBox2.Text & ":" & ComboBox1.Text & ":00"), vbLongTime)
-        ProgrammTimeStart(Pfad & "SoftStart.exe", Day(t), Month(t), Year(t), Hour(t), Minute(t), Second(t))
+        ProgrammTimeStart(Pfad & "SoftStart.exe", DateAndTime.Day(t), Month(t), Year(t), Hour(t), Minute(t), Second(t))
         Call speichern()
         Call shortcut()
         Me.Close()
@@ -169,7 +169,7 @@ Public Class Form1
     End Sub
 
     Private Sub MenuItem8_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem8.Click
-        Programminfo2()
+        ProgrammInfo()
     End Sub
 
     Private Sub MenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem2.Click
@@ -178,6 +178,8 @@ Public Class Form1
         Dim ShortcutFilename, ShortcutOri
         ShortcutFilename = "\windows\autostart\autostart.lnk"
         ShortcutOri = "\windows\startup\autostart.lnk"
+        File.Delete(ShortcutFilename)
+        File.Delete(ShortcutOri)
         ' Sprache 0 shows German and 1 shows English. Any other value shows no message.
         If Sprache = 0 Then
             MsgBox("Der Timer wurde deaktiviert.", 64, "Timer...")
