@@ -12,8 +12,8 @@ Public Class SoftStartTests
 
     ' S1: a time still to come today is shown and registered for today, one gone for tomorrow.
     <Theory>
-    <InlineData(2, "de_DE.UTF-8", "Aktuell:")>
-    <InlineData(-2, "en_US.UTF-8", "Actual:")>
+    <InlineData(2, "de_DE", "Aktuell:")>
+    <InlineData(-2, "en_US", "Actual:")>
     Public Sub NextRunIsTheNextTimeOfDay(minutes As Integer, locale As String, label As String)
         Language(locale)
         Dim target = Date.Now.AddMinutes(minutes)
