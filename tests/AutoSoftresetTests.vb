@@ -41,23 +41,40 @@ Public Class AutoSoftresetTests
         f.Close()
     End Sub
 
-    ' A3: Start beeps, registers SoftStart.exe for today, saves, writes both shortcuts, closes.
-    <Fact>
-    Public Sub StartRegistersSavesAndWritesShortcuts()
+    ' A3: Start beeps, registers SoftStart.exe for the time's next run (today, or tomorrow once
+    ' it has passed), saves, writes both shortcuts, closes.
+    <Theory>
+    <InlineData(2)>
+    <InlineData(-2)>
+    Public Sub StartRegistersSavesAndWritesShortcuts(minutes As Integer)
         Directory.CreateDirectory(Path.GetDirectoryName(Autostart))
         Directory.CreateDirectory(Path.GetDirectoryName(Startup))
+        Dim chosen = Date.Now.AddMinutes(minutes)
+        chosen = chosen.Date.AddHours(chosen.Hour).AddMinutes(chosen.Minute)
+        Dim expected = If(chosen > Date.Now, chosen, chosen.AddDays(1))
         Dim f = Open("07", "45")
-        f.ComboBox2.SelectedIndex = 5
-        f.ComboBox1.SelectedIndex = 6
+        f.ComboBox2.SelectedIndex = chosen.Hour
+        f.ComboBox1.SelectedIndex = chosen.Minute
         f.MenuItem4.PerformClick()
         Assert.True(f.IsDisposed)
         Assert.Contains("PlaySound " & Device.Folder & "\piep.wav", Log())
-        Assert.Equal(App & vbTab & Date.Today.ToString("yyyy-MM-dd") & " 05:06:00" & vbLf, Schedule())
-        Assert.Equal({"05", "06"}, File.ReadAllLines(Ini))
+        Assert.Equal(App & vbTab & expected.ToString("yyyy-MM-dd HH:mm:ss") & vbLf, Schedule())
+        Assert.Equal({chosen.ToString("HH"), chosen.ToString("mm")}, File.ReadAllLines(Ini))
         Dim target = Device.Folder & "\autostart.exe"
         Dim line = (target.Length + 2) & "#""" & target & """"
         Assert.Equal({line}, File.ReadAllLines(Autostart))
         Assert.Equal({line}, File.ReadAllLines(Startup))
+    End Sub
+
+    ' A3: with no hour chosen, Start registers nothing and the window stays open.
+    <Fact>
+    Public Sub StartWithoutAnHourDoesNothing()
+        Dim f = Open()
+        f.ComboBox1.SelectedIndex = 2
+        f.MenuItem4.PerformClick()
+        Assert.False(f.IsDisposed)
+        Assert.Equal("", Schedule())
+        f.Close()
     End Sub
 
     ' A4: Menu > Test plays the shutdown sound and soft-resets the device.

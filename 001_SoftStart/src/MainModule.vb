@@ -171,6 +171,7 @@ Public Module MainModule
         For i = Len(dateipfad) - 1 To 1 Step -1
             If Mid(dateipfad, i, 1) = "." Then
                 datei3 = Mid(dateipfad, i + 1, Len(dateipfad))
+                Exit For
             End If
         Next
         If datei3 = " " Then datei3 = ""

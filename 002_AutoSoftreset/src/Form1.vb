@@ -127,12 +127,15 @@ Public Class Form1
         Me.Close()
     End Sub
     Private Sub MenuItem4_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem4.Click '-- GO/Start
+        ' Without a valid hour and minute there is no time to register, so Start does nothing.
+        If Not IsDate(ComboBox2.Text & ":" & ComboBox1.Text & ":00") Then Exit Sub
         Dim snd As New Sound
         snd.Play(Pfad & "piep.wav")
         Dim t
-        ' Today's date joined with the chosen hour and minute, with seconds fixed at 00. Both
-        ' combo boxes must hold a valid time, because this sub has no On Error.
+        ' Today's date joined with the chosen hour and minute, with seconds fixed at 00. A time
+        ' that has come already today is moved to tomorrow, as SoftStart's checktime does.
         t = FormatDateTime(Date.Now(), vbShortDate) & " " & FormatDateTime(CDate(ComboBox2.Text & ":" & ComboBox1.Text & ":00"), vbLongTime)
+        If DateDiff(DateInterval.Second, CDate(t), Now) >= 0 Then t = DateAdd(DateInterval.Day, 1, t)
         ProgrammTimeStart(Pfad & "SoftStart.exe", DateAndTime.Day(t), Month(t), Year(t), Hour(t), Minute(t), Second(t))
         Call speichern()
         Call shortcut()
