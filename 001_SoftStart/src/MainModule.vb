@@ -100,21 +100,17 @@ Public Module MainModule
 
     Sub ProgrammInfo()
         Dim Web
-        Dim RChar As Object = Chr(13) & Chr(10)
-        Dim Mail As Object = "Mail: info@vendor.example"
+        Dim Mail As String = "Mail: info@vendor.example"
         Dim Meldung
-        Dim Tel As Object = "Tel: 01805 000000000"
+        Dim Tel As String = "Tel: 01805 000000000"
         If Sprache = 0 Then
             Web = "Internet: www.vendor-tools.example"
-            Meldung = "© 2004 vendor.example" & RChar & "Autor: Max Mustermann" & RChar & "Berlin (Deutschland)" & RChar & "Version: " & ver & RChar & Mail & RChar & Web & RChar & Tel
+            Meldung = "© 2004 vendor.example" & vbCrLf & "Autor: Max Mustermann" & vbCrLf & "Berlin (Deutschland)" & vbCrLf & "Version: " & ver & vbCrLf & Mail & vbCrLf & Web & vbCrLf & Tel
         Else
             Web = "Web: www.vendor.example/en"
-            Meldung = "© 2004 vendor.example" & RChar & "Author: Max Mustermann" & RChar & "Berlin (Germany)" & RChar & "Version: " & ver & RChar & Mail & RChar & Web
+            Meldung = "© 2004 vendor.example" & vbCrLf & "Author: Max Mustermann" & vbCrLf & "Berlin (Germany)" & vbCrLf & "Version: " & ver & vbCrLf & Mail & vbCrLf & Web
         End If
-        Dim assm As System.Reflection.AssemblyName = New System.Reflection.AssemblyName()
-        Dim title As Object = assm.Name
-        ' Style 48 shows the box with the exclamation icon.
-        MsgBox(Meldung, 48)
+        MsgBox(Meldung, MsgBoxStyle.Exclamation)
     End Sub
 
     Public Function verz11(ByVal dateipfad As String) As String

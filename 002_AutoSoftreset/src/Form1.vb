@@ -185,10 +185,10 @@ Public Class Form1
         File.Delete(ShortcutOri)
         ' Sprache 0 shows German and 1 shows English. Any other value shows no message.
         If Sprache = 0 Then
-            MsgBox("Der Timer wurde deaktiviert.", 64, "Timer...")
+            MsgBox("Der Timer wurde deaktiviert.", MsgBoxStyle.Information, "Timer...")
         End If
         If Sprache = 1 Then
-            MsgBox("The timer is disable now.", 64, "Timer...")
+            MsgBox("The timer is disable now.", MsgBoxStyle.Information, "Timer...")
         End If
 
     End Sub
