@@ -61,9 +61,6 @@ Public Class Form1
 
 
         zeit = hh & ":" & mm & ":00"
-        Dim zeit_heute, t2
-        zeit_heute = FormatDateTime(Now, DateFormat.ShortTime)
-        t2 = DateDiff(DateInterval.Minute, CDate(zeit_heute), CDate(zeit))
     End Sub
 
     Public Sub lesen2()
@@ -72,7 +69,7 @@ Public Class Form1
         Pfad = apath()
 
         Dim datei As System.IO.StreamReader
-        Dim FileName As Object
+        Dim FileName As String
 
         FileName = Pfad & "autosoftreset.ini"
         datei = System.IO.File.OpenText(FileName)

@@ -90,8 +90,8 @@ Public Module MainModule
         ' Pfad is joined without a separator, so it must end with a backslash. Each call
         ' overwrites the file with hour and minute on separate lines, and errors are ignored, so a
         ' failed save goes unnoticed.
-        autof = (Pfad & "autoturnoff.ini")
-        AutoTurnOFF = File.CreateText((autof))
+        autof = Pfad & "autoturnoff.ini"
+        AutoTurnOFF = File.CreateText(autof)
         AutoTurnOFF.WriteLine(hh)
         AutoTurnOFF.WriteLine(mm)
         AutoTurnOFF.Flush()

@@ -60,8 +60,7 @@ Public Class Form1
         If Width < 240 Then
         Else
             strFontName = "Nina"
-            ' 32 / 4 gives 8 point.
-            intFontSize = 32 / 4
+            intFontSize = 8
             objFont = New Font(strFontName, intFontSize, FontStyle.Regular)
             ComboBox2.Font = objFont
             ComboBox1.Font = objFont
