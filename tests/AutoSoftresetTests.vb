@@ -14,7 +14,7 @@ Public Class AutoSoftresetTests
         Return f
     End Function
 
-    ' A1: 24 hours, 60 minutes and the saved time, in the device's language; no ini, no time.
+    ' 24 hours, 60 minutes and the saved time, in the device's language; no ini, no time.
     <Theory>
     <InlineData("de_DE", "Softreset um:", "Beenden", True)>
     <InlineData("en_US", "Softreset at:", "Exit", False)>
@@ -31,7 +31,7 @@ Public Class AutoSoftresetTests
         f.Close()
     End Sub
 
-    ' A2: picking a minute saves hour and minute at once.
+    ' Picking a minute saves hour and minute at once.
     <Fact>
     Public Sub PickingAMinuteSaves()
         Dim f = Open("07", "45")
@@ -41,7 +41,7 @@ Public Class AutoSoftresetTests
         f.Close()
     End Sub
 
-    ' A3: Start beeps, registers SoftStart.exe for the time's next run (today, or tomorrow once
+    ' Start beeps, registers SoftStart.exe for the time's next run (today, or tomorrow once
     ' it has passed), saves, writes both shortcuts, closes.
     <Theory>
     <InlineData(2)>
@@ -66,7 +66,7 @@ Public Class AutoSoftresetTests
         Assert.Equal({line}, File.ReadAllLines(Startup))
     End Sub
 
-    ' A3: with no hour chosen, Start registers nothing and the window stays open.
+    ' With no hour chosen, Start registers nothing and the window stays open.
     <Fact>
     Public Sub StartWithoutAnHourDoesNothing()
         Dim f = Open()
@@ -77,7 +77,7 @@ Public Class AutoSoftresetTests
         f.Close()
     End Sub
 
-    ' A4: Menu > Test plays the shutdown sound and soft-resets the device.
+    ' Menu > Test plays the shutdown sound and soft-resets the device.
     <Fact>
     Public Sub TestResetsTheDevice()
         Dim f = Open("07", "45")
@@ -86,7 +86,7 @@ Public Class AutoSoftresetTests
         f.Close()
     End Sub
 
-    ' A5: Menu > Info shows the version, in the device's language.
+    ' Menu > Info shows the version, in the device's language.
     <Theory>
     <InlineData("de_DE", "Berlin (Deutschland)")>
     <InlineData("en_US", "Berlin (Germany)")>
@@ -99,7 +99,7 @@ Public Class AutoSoftresetTests
         f.Close()
     End Sub
 
-    ' A6: disabling clears the registration and the shortcuts and says so.
+    ' Disabling clears the registration and the shortcuts and says so.
     <Fact>
     Public Sub DisableClearsRegistrationAndShortcuts()
         Directory.CreateDirectory(Path.GetDirectoryName(Autostart))
@@ -115,7 +115,7 @@ Public Class AutoSoftresetTests
         f.Close()
     End Sub
 
-    ' A7: Exit saves hour and minute, though only a minute change saves at once.
+    ' Exit saves hour and minute, though only a minute change saves at once.
     <Fact>
     Public Sub ExitSavesAndCloses()
         Dim f = Open("07", "45")

@@ -10,7 +10,7 @@ Public Class SoftStartTests
         Return f
     End Function
 
-    ' S1: a time still to come today is shown and registered for today, one gone for tomorrow.
+    ' A time still to come today is shown and registered for today, one gone for tomorrow.
     <Theory>
     <InlineData(2, "de_DE", "Aktuell:")>
     <InlineData(-2, "en_US", "Actual:")>
@@ -28,7 +28,7 @@ Public Class SoftStartTests
         f.Timer2.Enabled = False
     End Sub
 
-    ' S2: the countdown runs 5 to 0, then the device is soft-reset and the window closes.
+    ' The countdown runs 5 to 0, then the device is soft-reset and the window closes.
     <Fact>
     Public Sub CountdownEndsInSoftReset()
         Dim f = Open(Date.Now.AddHours(1))
@@ -40,7 +40,7 @@ Public Class SoftStartTests
         Assert.Matches("PlaySound .*herunterfahren\.wav\nKernelIoControl IOCTL_HAL_REBOOT", Log())
     End Sub
 
-    ' S3: Cancel during the countdown closes the window with no reset.
+    ' Cancel during the countdown closes the window with no reset.
     <Fact>
     Public Sub CancelClosesWithoutReset()
         Dim f = Open(Date.Now.AddHours(1))
